@@ -334,14 +334,14 @@ Public Class rptRENRATEC
 
     Private Sub GroupHeader3_BeforePrint(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupHeader3.BeforePrint
         ' txtPageTotal holds the page count of the current supplier group. If its text is not
-        ' numeric, CInt throws. A one-page slip hides the page number and hyphen. Longer slips
-        ' show them. txtPageTotal itself is hidden in both branches.
+        ' numeric, CInt throws. A one-page slip hides the page number, hyphen and total. Longer
+        ' slips show them.
         If 2 > CInt(txtPageTotal.Text) Then
             txtPageTotal.Visible = False
             txtPageNum.Visible = False
             lblHifun.Visible = False
         Else
-            txtPageTotal.Visible = False
+            txtPageTotal.Visible = True
             txtPageNum.Visible = True
             lblHifun.Visible = True
         End If
