@@ -69,4 +69,21 @@ Public Class frmプリント範囲
         End With
     End Sub
 
+    ''' <summary>
+    ''' Prints the slips whose order date lies in the range, sorted as the report's groups need, and shows them.
+    ''' </summary>
+    Private Sub btn印刷_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn印刷.Click
+        Dim dt As DataTable = mdsData.Tables("DENPYO").Clone
+        For Each dr As DataRow In mdsData.Tables("DENPYO").Rows
+            If CDate(dr("HDATE")) >= CDate(txt日付From.Text) AndAlso CDate(dr("HDATE")) <= CDate(txt日付To.Text) Then dt.ImportRow(dr)
+        Next
+        Dim rpt As New rptRENRATEC
+        rpt.DataSource = New DataView(dt, "", "KUBN, TENPO, SIIRE_NM", DataViewRowState.CurrentRows)
+        rpt.Run()
+        Dim frm As New Form
+        frm.Size = New System.Drawing.Size(850, 700)
+        frm.Controls.Add(New DataDynamics.ActiveReports.Viewer.Viewer With {.Dock = DockStyle.Fill, .Document = rpt.Document})
+        frm.Show()
+    End Sub
+
 End Class

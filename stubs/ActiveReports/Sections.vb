@@ -1,4 +1,4 @@
-' Stand-in for the ActiveReports engine: the report's sections, controls and their enums,
+' Stand-in for the ActiveReports engine: the report's sections, controls, their enums and the printed document,
 ' with only the members that the program uses.
 
 Public Enum GroupKeepTogether
@@ -124,3 +124,7 @@ Public Class Shape
     Inherits ARControl
 End Class
 
+Public Class Document
+    Public PaperWidth, PaperHeight As Integer
+    Public Pages As New List(Of List(Of ARControl))
+End Class
