@@ -37,6 +37,7 @@ Public Class Section
     Public Event BeforePrint As EventHandler
     Public Event AfterPrint As EventHandler
 
+    ' Raises Format (0), BeforePrint (1) or AfterPrint (2).
     Friend Sub Fire(ByVal stage As Integer)
         Select Case stage
             Case 0
