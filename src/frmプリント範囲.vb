@@ -73,9 +73,10 @@ Public Class frmプリント範囲
     ''' Prints the slips whose order date lies in the range, sorted as the report's groups need, and shows them.
     ''' </summary>
     Private Sub btn印刷_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn印刷.Click
+        Dim datFrom As Date = CDate(txt日付From.Text), datTo As Date = CDate(txt日付To.Text)
         Dim dt As DataTable = mdsData.Tables("DENPYO").Clone
         For Each dr As DataRow In mdsData.Tables("DENPYO").Rows
-            If CDate(dr("HDATE")) >= CDate(txt日付From.Text) AndAlso CDate(dr("HDATE")) <= CDate(txt日付To.Text) Then dt.ImportRow(dr)
+            If CDate(dr("HDATE")) >= datFrom AndAlso CDate(dr("HDATE")) <= datTo Then dt.ImportRow(dr)
         Next
         Dim rpt As New rptRENRATEC
         rpt.DataSource = New DataView(dt, "", "KUBN, TENPO, SIIRE_NM", DataViewRowState.CurrentRows)

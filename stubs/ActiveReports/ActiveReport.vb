@@ -49,6 +49,7 @@ Public Class ActiveReport
         Dim view As DataView = If(TypeOf DataSource Is DataTable, DataSource.DefaultView, DataSource)
         Dim rows = view.Cast(Of DataRowView).Select(Function(v) v.Row).ToList
         Dim ph = Sections.OfType(Of PageHeader).First, pf = Sections.OfType(Of PageFooter).First
+        Dim detail = Sections.OfType(Of Detail).First
         Dim foots = Sections.OfType(Of GroupFooter).Reverse.ToList
         mHeads = Sections.OfType(Of GroupHeader).ToList
         Dim n = mHeads.Count
@@ -74,7 +75,7 @@ Public Class ActiveReport
                 mOpen(i) = rows(k)
                 Put(mHeads(i), rows(k), i)
             Next
-            Put(Sections.OfType(Of Detail).First, rows(k), n)
+            Put(detail, rows(k), n)
         Next
         If rows.Count > 0 Then
             For i = n - 1 To 0 Step -1
