@@ -206,7 +206,7 @@ Public Class rptRENRATEC
     ''' A group breaks each time its field value changes, so the data must be sorted by these
     ''' three keys in this order, or slips split apart.
     ''' </summary>
-    Private Sub rptHacyuFish_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.DataInitialize
+    Private Sub rptRENRATEC_DataInitialize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.DataInitialize
         '改行（Enter）をスペースに返還（テキストボックス）
         With Me
             ' These settings keep every detail row at a fixed height, so rows stay aligned
