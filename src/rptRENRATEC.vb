@@ -323,11 +323,10 @@ Public Class rptRENRATEC
     End Sub
 
     ''' <summary>
-    ''' Despite its name, this handler is wired to GroupFooter3.AfterPrint. Both counters
-    ''' therefore reset once a supplier group (SIIRE_NM) finishes, so numbering starts again at
-    ''' 1 for the next slip.
+    ''' Both counters reset once a supplier group (SIIRE_NM) finishes, so numbering starts again
+    ''' at 1 for the next slip.
     ''' </summary>
-    Private Sub GroupHeader3_AfterPrint(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupFooter3.AfterPrint
+    Private Sub GroupFooter3_AfterPrint(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupFooter3.AfterPrint
         mintLineCnt = 0         '改ページ時、行数クリア
         mintLineGyo = 0         '改ページ時、行数クリア
     End Sub
