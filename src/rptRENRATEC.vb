@@ -279,8 +279,8 @@ Public Class rptRENRATEC
             lblFax.Text = "FAX: " + .gudtSystmInfo.mstrFAX
         End With
         '仕入れプリント範囲から取得
-        txt発注日Start.Text = gFrmプリント範囲.txt日付From.Text.ToString
-        txt発注日End.Text = gFrmプリント範囲.txt日付To.Text.ToString
+        txt発注日Start.Text = gFrmプリント範囲.txt日付From.Text
+        txt発注日End.Text = gFrmプリント範囲.txt日付To.Text
         ' When the form hides its end-date box, only a single date is printed. The end date
         ' and the "from" label are hidden together so no dangling range marker remains.
         If Not gFrmプリント範囲.txt日付To.Visible Then
